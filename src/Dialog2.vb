@@ -14,6 +14,7 @@ Public Class Dialog2
         If hasadminrights = False Then
             MsgBox("Changes will not be saved, must be logged in under a user with Windows ADMIN rights!", MsgBoxStyle.Information)
             Me.Close()
+            Exit Sub
         End If
         Dim a As Integer
         Dim c As String
@@ -39,38 +40,8 @@ Public Class Dialog2
         End If
         WriteToRegistry(TextBox1.Text, "p1")
         If c = "" Then c = "!!!!"
-        WriteToRegistry(c, "SP")
-        Dim pl As String
-        Dim g As String
-        Dim m As String
-        Dim x As String
-        Dim y As Integer
-        Dim z As String
-        Dim zz As String
-        pl = ReadFromRegistry("sp")
-        protected_printers_count = 0
-        g = ""
-        For a = 1 To Len(pl)
-            m = Mid(pl, a, 1)
-            If m = "!" And (Mid(pl, a, 4) = "!!!!") Then
-                y = InStr(g, "<*>", CompareMethod.Binary)
-                If y Then
-                    x = Mid(g, 1, y - 1)
-                    z = Mid(g, y + 3)
-                    g = x
-                    zz = z
-                Else
-                    zz = ""
-                End If
-                a = a + 3
-                protected_printers_count = protected_printers_count + 1
-                protected_printers(protected_printers_count) = g
-                protected_passwords(protected_printers_count) = zz
-                g = ""
-            Else
-                g = g & m
-            End If
-        Next
+        WriteToRegistry(c, "sp")
+        load_protected_printers()
         MsgBox("Password Data Saved - Print Lock loaded and ready!", MsgBoxStyle.Information)
         If usewmi Then
             Form1.Timer1.Enabled = True
@@ -288,7 +259,7 @@ L0:
             appdir = newkey
             newkey = newkey & "\huphelper.exe"
             regKey = Microsoft.Win32.Registry.LocalMachine.OpenSubKey("Software\Microsoft\Windows\CurrentVersion\Run", True)
-            regKey.DeleteValue("PrintLock")
+            regKey.DeleteValue("PrintLock", False)
             regKey.Close()
             r = Shell("MsiExec.exe /I" & proddete, 1)
             System.Windows.Forms.Application.DoEvents()

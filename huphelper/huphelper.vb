@@ -1,0 +1,19 @@
+' Started at boot by the Run value: starts symeria.exe from its own folder whenever none runs.
+Module huphelper
+    Sub Main()
+        Do
+            If Not Running() Then Process.Start(IO.Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "symeria.exe"))
+            Threading.Thread.Sleep(3000)
+        Loop
+    End Sub
+
+    ' Mono names another managed program after its runtime (mono-sgen): there the program is known by its module.
+    Function Running() As Boolean
+        For Each p In Process.GetProcessesByName("symeria").Concat(Process.GetProcessesByName("mono-sgen"))
+            For Each m As ProcessModule In p.Modules
+                If m.ModuleName = "symeria.exe" Then Return True
+            Next
+        Next
+        Return False
+    End Function
+End Module

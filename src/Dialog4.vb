@@ -1,0 +1,5 @@
+Public Class Dialog4
+    Private Sub OK_Button_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles OK_Button.Click
+        Me.Close()
+    End Sub
+End Class

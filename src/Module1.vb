@@ -1,0 +1,91 @@
+Imports Microsoft.Win32
+Imports System.Printing
+
+Module Module1
+    Public hasadminrights As Boolean
+    Public licenseto As String
+    Public usewmi As Boolean = True
+    Public loadhelper As Boolean = True
+    Public regKey As RegistryKey
+    Public protected_printers(), protected_passwords() As String
+    Public protected_printers_count As Integer
+    Public ht3 As New Hashtable
+
+    Sub Main()
+        Application.Run(Form1)
+    End Sub
+
+    Public Function ReadFromRegistry(ByVal name As String) As String
+        Using key = Registry.LocalMachine.OpenSubKey("Software\symeria")
+            If key Is Nothing Then Return ""
+            Return key.GetValue(name, "")
+        End Using
+    End Function
+
+    Public Sub WriteToRegistry(ByVal value As String, ByVal name As String)
+        Using key = Registry.LocalMachine.CreateSubKey("Software\symeria")
+            key.SetValue(name, value)
+        End Using
+    End Sub
+
+    Public Sub load_protected_printers()
+        Dim a As Integer
+        Dim pl As String
+        Dim g As String
+        Dim m As String
+        Dim x As String
+        Dim y As Integer
+        Dim z As String
+        Dim zz As String
+        pl = ReadFromRegistry("sp")
+        ReDim protected_printers(Len(pl)), protected_passwords(Len(pl))
+        protected_printers_count = 0
+        g = ""
+        For a = 1 To Len(pl)
+            m = Mid(pl, a, 1)
+            If m = "!" And (Mid(pl, a, 4) = "!!!!") Then
+                y = InStr(g, "<*>", CompareMethod.Binary)
+                If y Then
+                    x = Mid(g, 1, y - 1)
+                    z = Mid(g, y + 3)
+                    g = x
+                    zz = z
+                Else
+                    zz = ""
+                End If
+                a = a + 3
+                protected_printers_count = protected_printers_count + 1
+                protected_printers(protected_printers_count) = g
+                protected_passwords(protected_printers_count) = zz
+                g = ""
+            Else
+                g = g & m
+            End If
+        Next
+    End Sub
+
+    ' The keys of ht3 name a held job as "printer, job id"; its value is the job id.
+    Public Sub resumejob(ByVal key As String, ByVal value As Integer)
+        Dim pserver As New LocalPrintServer
+        pserver.GetPrintQueue(Left(key, InStrRev(key, ", ") - 1)).GetJob(value).Resume()
+    End Sub
+
+    Public Sub killjobs_pq()
+        Dim pserver As New LocalPrintServer
+        For Each queue In pserver.GetPrintQueues()
+            For Each job In queue.GetPrintJobInfoCollection()
+                job.Cancel()
+            Next
+        Next
+        ht3.Clear()
+    End Sub
+
+    ' Mono names another managed program after its runtime (mono-sgen): there the helper is known by its module.
+    Public Sub kill_helper()
+        For Each helper In Process.GetProcessesByName("huphelper").Concat(Process.GetProcessesByName("mono-sgen"))
+            For Each m As ProcessModule In helper.Modules
+                If m.ModuleName = "huphelper.exe" Then helper.Kill()
+            Next
+        Next
+    End Sub
+End Module
