@@ -1,8 +1,10 @@
 ' Started at boot by the Run value: starts symeria.exe from its own folder whenever none runs.
 Module huphelper
+    ReadOnly program As String = IO.Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "symeria.exe")
+
     Sub Main()
         Do
-            If Not Running() Then Process.Start(IO.Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "symeria.exe"))
+            If Not Running() Then Process.Start(program)
             Threading.Thread.Sleep(3000)
         Loop
     End Sub
@@ -11,7 +13,7 @@ Module huphelper
     Function Running() As Boolean
         For Each p In Process.GetProcessesByName("symeria").Concat(Process.GetProcessesByName("mono-sgen"))
             For Each m As ProcessModule In p.Modules
-                If m.ModuleName = "symeria.exe" Then Return True
+                If m.FileName = program Then Return True
             Next
         Next
         Return False
