@@ -12,9 +12,11 @@ Module huphelper
     ' Mono names another managed program after its runtime (mono-sgen): there the program is known by its module.
     Function Running() As Boolean
         For Each p In Process.GetProcessesByName("symeria").Concat(Process.GetProcessesByName("mono-sgen"))
-            For Each m As ProcessModule In p.Modules
-                If m.FileName = program Then Return True
-            Next
+            Try
+                If p.Modules.Cast(Of ProcessModule).Any(Function(m) m.FileName = program) Then Return True
+            Catch ex As InvalidOperationException
+                ' it has ended meanwhile
+            End Try
         Next
         Return False
     End Function

@@ -47,7 +47,7 @@ Partial Class Form1
         Me.Controls.Add(Me.Button1)
         Me.MaximizeBox = false
         Me.Name = "Form1"
-        Me.Text = "Printer Lock"
+        Me.Text = "Printer Passwords"
         Me.ResumeLayout(false)
 
 End Sub

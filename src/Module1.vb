@@ -83,9 +83,11 @@ Module Module1
     ' Mono names another managed program after its runtime (mono-sgen): there the helper is known by its module.
     Public Sub kill_helper()
         For Each helper In Process.GetProcessesByName("huphelper").Concat(Process.GetProcessesByName("mono-sgen"))
-            For Each m As ProcessModule In helper.Modules
-                If m.ModuleName = "huphelper.exe" Then helper.Kill()
-            Next
+            Try
+                If helper.Modules.Cast(Of ProcessModule).Any(Function(m) m.ModuleName = "huphelper.exe") Then helper.Kill()
+            Catch ex As InvalidOperationException
+                ' it has ended meanwhile
+            End Try
         Next
     End Sub
 End Module
