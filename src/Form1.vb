@@ -14,11 +14,12 @@ Public Class Form1
     End Sub
 
     Private Sub Button1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button1.Click
-        If ReadFromRegistry("p1") <> "" Then
+        Dim p1 As String = ReadFromRegistry("p1")
+        If p1 <> "" Then
             Dialog5.TextBox2.Text = "ADMIN PASSWORD"
             Dialog5.TextBox3.Text = ""
             Dialog5.ShowDialog()
-            If Dialog5.TextBox3.Text <> ReadFromRegistry("p1") Then
+            If Dialog5.TextBox3.Text <> p1 Then
                 MsgBox("Wrong ADMIN password!", MsgBoxStyle.Information)
                 Exit Sub
             End If
@@ -52,7 +53,7 @@ Public Class Form1
         For Each k As String In New ArrayList(ht3.Keys)
             If Not seen(k) Then
                 seen(k) = True
-                printer = Strings.Left(k, InStrRev(k, ", ") - 1)
+                printer = held_printer(k)
                 Dialog5.TextBox2.Text = printer & ": " & pserver.GetPrintQueue(printer).GetJob(ht3(k)).Name
                 Dialog5.TextBox3.Text = ""
                 Dialog5.ShowDialog()

@@ -65,9 +65,13 @@ Module Module1
     End Sub
 
     ' The keys of ht3 name a held job as "printer, job id"; its value is the job id.
+    Public Function held_printer(ByVal key As String) As String
+        Return Left(key, InStrRev(key, ", ") - 1)
+    End Function
+
     Public Sub resumejob(ByVal key As String, ByVal value As Integer)
         Dim pserver As New LocalPrintServer
-        pserver.GetPrintQueue(Left(key, InStrRev(key, ", ") - 1)).GetJob(value).Resume()
+        pserver.GetPrintQueue(held_printer(key)).GetJob(value).Resume()
     End Sub
 
     Public Sub killjobs_pq()
