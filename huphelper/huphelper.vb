@@ -9,13 +9,17 @@ Module huphelper
         Loop
     End Sub
 
-    ' Mono names another managed program after its runtime (mono-sgen): there the program is known by its module.
+    ' Mono names another managed program after its runtime (mono-sgen) and gives the runtime's path for each of its
+    ' modules: there the program is known by the files it has mapped.
     Function Running() As Boolean
         For Each p In Process.GetProcessesByName("symeria").Concat(Process.GetProcessesByName("mono-sgen"))
             Try
-                If p.Modules.Cast(Of ProcessModule).Any(Function(m) m.FileName = program) Then Return True
+                If p.Modules.Cast(Of ProcessModule).Any(Function(m) m.FileName = program) OrElse
+                    IO.File.ReadAllText("/proc/" & p.Id & "/maps").Contains(" " & program & vbLf) Then Return True
             Catch ex As InvalidOperationException
                 ' it has ended meanwhile
+            Catch ex As IO.IOException
+                ' it has ended meanwhile, or there is no /proc
             End Try
         Next
         Return False

@@ -243,10 +243,14 @@ Public Class JobsTests
         Dim program = IO.Path.Combine(folder, "symeria.exe")
         Process.Start("mono", IO.Path.Combine(folder, "huphelper.exe"))
         Try
-            Assert.True(WaitFor(Function() Pids(program) <> ""))
+            ' A few helper periods on, exactly one copy runs: a pid and its line end.
+            Threading.Thread.Sleep(10000)
             Dim first = Pids(program)
+            Assert.Matches("^\d+\n$", first)
             Run("kill", first)
-            Assert.True(WaitFor(Function() Pids(program) <> "" And Pids(program) <> first))
+            Threading.Thread.Sleep(10000)
+            Assert.Matches("^\d+\n$", Pids(program))
+            Assert.NotEqual(first, Pids(program))
         Finally
             kill_helper()
             Run("pkill", "-f " & program)
