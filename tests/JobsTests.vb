@@ -254,6 +254,7 @@ Public Class JobsTests
         Finally
             kill_helper()
             Run("pkill", "-f " & program)
+            IO.Directory.Delete(folder, True)
         End Try
     End Sub
 
