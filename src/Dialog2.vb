@@ -261,7 +261,7 @@ L0:
             regKey = Microsoft.Win32.Registry.LocalMachine.OpenSubKey("Software\Microsoft\Windows\CurrentVersion\Run", True)
             regKey.DeleteValue("PrintLock", False)
             regKey.Close()
-            r = Shell("MsiExec.exe /I" & proddete, 1)
+            r = Shell("MsiExec.exe /X" & proddete, 1)
             System.Windows.Forms.Application.DoEvents()
             loadhelper = False
             kill_helper()

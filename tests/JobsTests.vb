@@ -284,6 +284,6 @@ Public Class JobsTests
             Assert.Null(RunValue())
         Next
         Assert.True(WaitFor(Function() IO.File.Exists("/tmp/msiexec.log") AndAlso IO.File.ReadAllLines("/tmp/msiexec.log").Length = 2))
-        Assert.All(IO.File.ReadAllLines("/tmp/msiexec.log"), Sub(options) Assert.Equal("/I{CD97A3D8-EA4D-4792-8DB5-5D5B4A7A918D}", options))
+        Assert.All(IO.File.ReadAllLines("/tmp/msiexec.log"), Sub(options) Assert.Equal("/X{CD97A3D8-EA4D-4792-8DB5-5D5B4A7A918D}", options))
     End Sub
 End Class
