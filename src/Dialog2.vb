@@ -163,12 +163,12 @@ Public Class Dialog2
         On Error GoTo L0
         Dim printn As String
         Dim printqname As String
-        For Each i As Object In ht3
+        For Each i As Object In held_jobs
             printn = i.value
             printqname = i.key
             resumejob(printqname, printn)
         Next
-        ht3.Clear()
+        held_jobs.Clear()
         Exit Sub
 L0:
         Resume Next
@@ -182,7 +182,7 @@ L0:
         Dim test As String
         If Button3.Text = "DISABLE PRINTLOCK IN SYSTEM STARTUP" Then
             r = MsgBox("Do you wish to remove PrintLock from starting up when PC reboots? ", MsgBoxStyle.YesNo)
-            If r = 6 Then
+            If r = MsgBoxResult.Yes Then
                 newkey = System.IO.Path.GetDirectoryName(
                     System.Reflection.Assembly.GetExecutingAssembly().GetName().CodeBase)
                 If newkey.Substring(0, 6) = "file:\" Then
@@ -237,7 +237,7 @@ L0:
         End If
         Dim answer As Integer
         answer = MsgBox("Are you sure you wish to close PRINTLOCK? ", MsgBoxStyle.YesNo)
-        If answer = 6 Then
+        If answer = MsgBoxResult.Yes Then
             kill_helper()
             End
         End If
@@ -248,9 +248,9 @@ L0:
             Exit Sub
         End If
         r = MsgBox("Are you sure you wish to UNINSTALL PrintLock? ", MsgBoxStyle.YesNo)
-        Dim proddete As String
-        proddete = "{CD97A3D8-EA4D-4792-8DB5-5D5B4A7A918D}"
-        If r = 6 Then
+        Dim productcode As String
+        productcode = "{CD97A3D8-EA4D-4792-8DB5-5D5B4A7A918D}"
+        If r = MsgBoxResult.Yes Then
             newkey = System.IO.Path.GetDirectoryName(
                 System.Reflection.Assembly.GetExecutingAssembly().GetName().CodeBase)
             If newkey.Substring(0, 6) = "file:\" Then
@@ -261,7 +261,7 @@ L0:
             regKey = Microsoft.Win32.Registry.LocalMachine.OpenSubKey("Software\Microsoft\Windows\CurrentVersion\Run", True)
             regKey.DeleteValue("PrintLock", False)
             regKey.Close()
-            r = Shell("MsiExec.exe /X" & proddete, 1)
+            r = Shell("MsiExec.exe /X" & productcode, AppWinStyle.NormalFocus)
             System.Windows.Forms.Application.DoEvents()
             loadhelper = False
             kill_helper()

@@ -37,7 +37,7 @@ Public Class Form1
                     k = queue.Name & ", " & job.JobIdentifier
                     If Not seen.ContainsKey(k) Then
                         job.Pause()
-                        ht3(k) = job.JobIdentifier
+                        held_jobs(k) = job.JobIdentifier
                         seen(k) = False
                     End If
                 Next
@@ -50,17 +50,17 @@ Public Class Form1
         Dim pserver As New LocalPrintServer
         Dim printer As String
         Timer2.Enabled = False
-        For Each k As String In New ArrayList(ht3.Keys)
+        For Each k As String In New ArrayList(held_jobs.Keys)
             If Not seen(k) Then
                 seen(k) = True
                 printer = held_printer(k)
-                Dialog5.TextBox2.Text = printer & ": " & pserver.GetPrintQueue(printer).GetJob(ht3(k)).Name
+                Dialog5.TextBox2.Text = printer & ": " & pserver.GetPrintQueue(printer).GetJob(held_jobs(k)).Name
                 Dialog5.TextBox3.Text = ""
                 Dialog5.ShowDialog()
                 For a As Integer = 1 To protected_printers_count
                     If protected_printers(a) = printer And protected_passwords(a) = Dialog5.TextBox3.Text Then
-                        resumejob(k, ht3(k))
-                        ht3.Remove(k)
+                        resumejob(k, held_jobs(k))
+                        held_jobs.Remove(k)
                     End If
                 Next
             End If

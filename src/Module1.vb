@@ -9,7 +9,7 @@ Module Module1
     Public regKey As RegistryKey
     Public protected_printers(), protected_passwords() As String
     Public protected_printers_count As Integer
-    Public ht3 As New Hashtable
+    Public held_jobs As New Hashtable
 
     Sub Main()
         Application.Run(Form1)
@@ -64,7 +64,7 @@ Module Module1
         Next
     End Sub
 
-    ' The keys of ht3 name a held job as "printer, job id"; its value is the job id.
+    ' The keys of held_jobs name a held job as "printer, job id"; its value is the job id.
     Public Function held_printer(ByVal key As String) As String
         Return Left(key, InStrRev(key, ", ") - 1)
     End Function
@@ -81,7 +81,7 @@ Module Module1
                 job.Cancel()
             Next
         Next
-        ht3.Clear()
+        held_jobs.Clear()
     End Sub
 
     ' Mono names another managed program after its runtime (mono-sgen): there the helper is known by its module.

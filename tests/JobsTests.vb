@@ -11,7 +11,7 @@ Public Class JobsTests
         WriteToRegistry("", "p1")
         WriteToRegistry("", "sp")
         SetRunValue(Nothing)
-        ht3.Clear()
+        held_jobs.Clear()
         Run("cancel", "-a")
     End Sub
 
@@ -155,9 +155,9 @@ Public Class JobsTests
         Print("Printer2", "three")
         Answer()
         Program.Forms.Form1.Show()
-        Assert.True(WaitFor(Function() ht3.Count = 2))
+        Assert.True(WaitFor(Function() held_jobs.Count = 2))
         Assert.Equal(jobs, Held())
-        Assert.Equal(jobs.Select(AddressOf JobNumber), ht3.Values.Cast(Of Integer).OrderBy(Function(n) n))
+        Assert.Equal(jobs.Select(AddressOf JobNumber), held_jobs.Values.Cast(Of Integer).OrderBy(Function(n) n))
     End Sub
 
     <Fact>
@@ -170,7 +170,7 @@ Public Class JobsTests
                End Sub)
         Dim job = Print("Printer1", "letter")
         Program.Forms.Form1.Show()
-        Assert.True(WaitFor(Function() Said.Count = 1 And ht3.Count = 0))
+        Assert.True(WaitFor(Function() Said.Count = 1 And held_jobs.Count = 0))
         Assert.Equal("Printer1: letter", asked)
         Assert.Empty(Held())
         Answer(Type("wrong"))
@@ -178,17 +178,17 @@ Public Class JobsTests
         Assert.False(WaitFor(Function() Said.Count > 1, 5))
         Assert.Equal({"Dialog5"}, Said)
         Assert.Equal({job}, Held())
-        Assert.Equal(1, ht3.Count)
+        Assert.Equal(1, held_jobs.Count)
     End Sub
 
     <Fact>
     Sub CancelAllJobsEmptiesEveryQueueAndTheHeldList()
         Print("Printer1", "one")
         Print("Printer2", "two", " -H hold")
-        ht3.Add("Printer2, 0", 0)
+        held_jobs.Add("Printer2, 0", 0)
         OpenConsole().Button1.PerformClick()
         Assert.Empty(Waiting())
-        Assert.Empty(ht3)
+        Assert.Empty(held_jobs)
     End Sub
 
     <Fact>
@@ -197,12 +197,12 @@ Public Class JobsTests
         Dim jobs = {Print("Printer1", "one"), Print("Printer1", "two"), Print("Printer2", "three")}
         Answer()
         Program.Forms.Form1.Show()
-        Assert.True(WaitFor(Function() ht3.Count = 3))
+        Assert.True(WaitFor(Function() held_jobs.Count = 3))
         Program.Forms.Form1.Timer1.Enabled = False
         OpenConsole().Button2.PerformClick()
         Assert.Empty(Held())
         Assert.Equal(jobs, Waiting())
-        Assert.Empty(ht3)
+        Assert.Empty(held_jobs)
     End Sub
 
     <Fact>
