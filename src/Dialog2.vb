@@ -17,7 +17,7 @@ Public Class Dialog2
             Exit Sub
         End If
         Dim a As Integer
-        Dim c As String
+        Dim saved As String
         If TextBox1.Text = "" Or TextBox4.Text = "" Then
             MsgBox("You must provide ADMIN Password!", MsgBoxStyle.Information)
             Exit Sub
@@ -30,7 +30,7 @@ Public Class Dialog2
         checklist = False
         For a = 0 To CheckedListBox1.Items.Count - 1
             If CheckedListBox1.GetItemCheckState(a) = CheckState.Checked Then
-                c = c & CheckedListBox1.Items.Item(a).ToString & "<*>" & ListBox1.Items.Item(a) & "!!!!"
+                saved = saved & CheckedListBox1.Items.Item(a).ToString & "<*>" & ListBox1.Items.Item(a) & "!!!!"
                 checklist = True
             End If
         Next
@@ -39,8 +39,8 @@ Public Class Dialog2
             Exit Sub
         End If
         WriteToRegistry(TextBox1.Text, "p1")
-        If c = "" Then c = "!!!!"
-        WriteToRegistry(c, "sp")
+        If saved = "" Then saved = "!!!!"
+        WriteToRegistry(saved, "sp")
         load_protected_printers()
         MsgBox("Password Data Saved - Print Lock loaded and ready!", MsgBoxStyle.Information)
         If usewmi Then
@@ -53,21 +53,19 @@ Public Class Dialog2
     Private Sub Cancel_Button_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
     End Sub
     Private Sub Dialog2_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Me.Load
-        Dim cc As String
-        Dim cd As String
+        Dim startup As String
+        Dim saved As String
         Dim dd As String
         Dim uz As String
-        Dim pt As String
-        Dim ipd As String
         Dim y As Integer
-        Dim pttemp As String
+        Dim password As String
         Dim installed_printer As String
         If hasadminrights = False Then
             Button3.Visible = False
             Button5.Visible = False
         End If
         TextBox1.Text = ReadFromRegistry("p1")
-        cd = ReadFromRegistry("sp")
+        saved = ReadFromRegistry("sp")
         flicense.Text = "LIC TO: " & licenseto
         CheckedListBox1.Items.Clear()
         dd = ""
@@ -77,21 +75,19 @@ Public Class Dialog2
             CheckedListBox1.Items.Add(installed_printer)
             ListBox1.Items.Add("")
             dd = ""
-            For zz As Integer = 1 To Len(cd)
-                uz = Mid(cd, zz, 1)
-                If uz = "!" And (Mid(cd, zz, 4) = "!!!!") Then
+            For zz As Integer = 1 To Len(saved)
+                uz = Mid(saved, zz, 1)
+                If uz = "!" And (Mid(saved, zz, 4) = "!!!!") Then
                     y = InStr(dd, "<*>", CompareMethod.Binary)
                     If y Then
-                        pt = Mid(dd, 1, y - 1)
-                        ipd = Mid(dd, y + 3)
-                        dd = pt
-                        pttemp = ipd
+                        password = Mid(dd, y + 3)
+                        dd = Mid(dd, 1, y - 1)
                     Else
-                        pttemp = ""
+                        password = ""
                     End If
                     If installed_printer = dd Then
                         CheckedListBox1.SetItemChecked(CheckedListBox1.Items.Count - 1, True)
-                        ListBox1.Items(CheckedListBox1.Items.Count - 1) = pttemp
+                        ListBox1.Items(CheckedListBox1.Items.Count - 1) = password
                     End If
                     zz = zz + 3
                     dd = ""
@@ -109,8 +105,8 @@ Public Class Dialog2
             appdir = newkey
             newkey = newkey & "\huphelper.exe"
             regKey = Microsoft.Win32.Registry.LocalMachine.OpenSubKey("Software\Microsoft\Windows\CurrentVersion\Run", True)
-            cc = regKey.GetValue("PrintLock")
-            If cc = "" Then
+            startup = regKey.GetValue("PrintLock")
+            If startup = "" Then
                 Button3.Text = "ENABLE PRINTLOCK IN SYSTEM STARTUP"
             Else
                 Button3.Text = "DISABLE PRINTLOCK IN SYSTEM STARTUP"
@@ -136,16 +132,16 @@ Public Class Dialog2
     Private Sub CheckBox2_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs)
     End Sub
     Private Sub CheckedListBox1_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles CheckedListBox1.SelectedIndexChanged
-        Dim z As String
+        Dim password As String
         If CheckedListBox1.GetItemCheckState(CheckedListBox1.SelectedIndex) = CheckState.Checked Then
             Dialog5.TextBox2.Text = ""
             Dialog5.TextBox3.Text = ""
             Dialog5.ShowDialog()
-            z = Dialog5.TextBox3.Text
-            If z = "" Then
+            password = Dialog5.TextBox3.Text
+            If password = "" Then
                 CheckedListBox1.SetItemChecked(CheckedListBox1.SelectedIndex, False)
             End If
-            ListBox1.Items(CheckedListBox1.SelectedIndex) = z
+            ListBox1.Items(CheckedListBox1.SelectedIndex) = password
             If Strings.Left(CheckedListBox1.Items(CheckedListBox1.SelectedIndex), 2) = "\\" Then
                 MsgBox("IMPORTANT: You are placing a password on a network printer. It is recommended that you access the advanced properties on the 'Shared Printer Server' and select 'Start Printing after last page is spooled'", MsgBoxStyle.Information)
             End If
@@ -178,8 +174,8 @@ L0:
             MsgBox("You must have WINDOWS admin rights to use this feature!", MsgBoxStyle.Information)
             Exit Sub
         End If
-        Dim answer As Integer
-        Dim test As String
+        Dim current As Integer
+        Dim startup As String
         If Button3.Text = "DISABLE PRINTLOCK IN SYSTEM STARTUP" Then
             r = MsgBox("Do you wish to remove PrintLock from starting up when PC reboots? ", MsgBoxStyle.YesNo)
             If r = MsgBoxResult.Yes Then
@@ -205,8 +201,8 @@ L0:
             appdir = newkey
             newkey = newkey & "\huphelper.exe"
             regKey = Microsoft.Win32.Registry.LocalMachine.OpenSubKey("Software\Microsoft\Windows\CurrentVersion\Run", True)
-            answer = regKey.GetValue("PrintLock")
-            If (answer = 0) Then
+            current = regKey.GetValue("PrintLock")
+            If (current = 0) Then
                 regKey.SetValue("PrintLock", newkey)
             End If
             regKey.Close()
@@ -221,8 +217,8 @@ L0:
         appdir = newkey
         newkey = newkey & "\huphelper.exe"
         regKey = Microsoft.Win32.Registry.LocalMachine.OpenSubKey("Software\Microsoft\Windows\CurrentVersion\Run", True)
-        test = regKey.GetValue("PrintLock")
-        If test = "" Then
+        startup = regKey.GetValue("PrintLock")
+        If startup = "" Then
             Button3.Text = "ENABLE PRINTLOCK IN SYSTEM STARTUP"
         Else
             Button3.Text = "DISABLE PRINTLOCK IN SYSTEM STARTUP"

@@ -30,33 +30,29 @@ Module Module1
 
     Public Sub load_protected_printers()
         Dim a As Integer
-        Dim pl As String
+        Dim saved As String
         Dim g As String
         Dim m As String
-        Dim x As String
         Dim y As Integer
-        Dim z As String
-        Dim zz As String
-        pl = ReadFromRegistry("sp")
-        ReDim protected_printers(Len(pl)), protected_passwords(Len(pl))
+        Dim password As String
+        saved = ReadFromRegistry("sp")
+        ReDim protected_printers(Len(saved)), protected_passwords(Len(saved))
         protected_printers_count = 0
         g = ""
-        For a = 1 To Len(pl)
-            m = Mid(pl, a, 1)
-            If m = "!" And (Mid(pl, a, 4) = "!!!!") Then
+        For a = 1 To Len(saved)
+            m = Mid(saved, a, 1)
+            If m = "!" And (Mid(saved, a, 4) = "!!!!") Then
                 y = InStr(g, "<*>", CompareMethod.Binary)
                 If y Then
-                    x = Mid(g, 1, y - 1)
-                    z = Mid(g, y + 3)
-                    g = x
-                    zz = z
+                    password = Mid(g, y + 3)
+                    g = Mid(g, 1, y - 1)
                 Else
-                    zz = ""
+                    password = ""
                 End If
                 a = a + 3
                 protected_printers_count = protected_printers_count + 1
                 protected_printers(protected_printers_count) = g
-                protected_passwords(protected_printers_count) = zz
+                protected_passwords(protected_printers_count) = password
                 g = ""
             Else
                 g = g & m
